@@ -1,0 +1,288 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FindUnInvoiced
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.FindGrid = New System.Windows.Forms.DataGridView()
+        Me.PanelAcct = New System.Windows.Forms.Panel()
+        Me.AutoRefresh = New System.Windows.Forms.CheckBox()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.branddesc = New System.Windows.Forms.TextBox()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.FindItem = New System.Windows.Forms.TextBox()
+        Me.findrefno = New System.Windows.Forms.TextBox()
+        Me.findvoch = New System.Windows.Forms.TextBox()
+        Me.FindNow = New System.Windows.Forms.Button()
+        Me.FindAcct = New System.Windows.Forms.TextBox()
+        Me.vochtype = New System.Windows.Forms.TextBox()
+        Me.brancode = New System.Windows.Forms.TextBox()
+        Me.Panel2.SuspendLayout()
+        CType(Me.FindGrid, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.PanelAcct.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Panel2
+        '
+        Me.Panel2.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.Panel2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.Panel2.Controls.Add(Me.FindGrid)
+        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel2.Location = New System.Drawing.Point(0, 69)
+        Me.Panel2.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(1085, 342)
+        Me.Panel2.TabIndex = 18
+        '
+        'FindGrid
+        '
+        Me.FindGrid.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.FindGrid.Location = New System.Drawing.Point(9, 5)
+        Me.FindGrid.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.FindGrid.Name = "FindGrid"
+        Me.FindGrid.Size = New System.Drawing.Size(1067, 327)
+        Me.FindGrid.TabIndex = 289
+        '
+        'PanelAcct
+        '
+        Me.PanelAcct.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.PanelAcct.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.PanelAcct.Controls.Add(Me.AutoRefresh)
+        Me.PanelAcct.Controls.Add(Me.Label4)
+        Me.PanelAcct.Controls.Add(Me.branddesc)
+        Me.PanelAcct.Controls.Add(Me.Label3)
+        Me.PanelAcct.Controls.Add(Me.Label2)
+        Me.PanelAcct.Controls.Add(Me.Label1)
+        Me.PanelAcct.Controls.Add(Me.Label5)
+        Me.PanelAcct.Controls.Add(Me.FindItem)
+        Me.PanelAcct.Controls.Add(Me.findrefno)
+        Me.PanelAcct.Controls.Add(Me.findvoch)
+        Me.PanelAcct.Controls.Add(Me.FindNow)
+        Me.PanelAcct.Controls.Add(Me.FindAcct)
+        Me.PanelAcct.Controls.Add(Me.vochtype)
+        Me.PanelAcct.Controls.Add(Me.brancode)
+        Me.PanelAcct.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PanelAcct.Location = New System.Drawing.Point(0, 0)
+        Me.PanelAcct.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.PanelAcct.Name = "PanelAcct"
+        Me.PanelAcct.Size = New System.Drawing.Size(1085, 69)
+        Me.PanelAcct.TabIndex = 15
+        '
+        'AutoRefresh
+        '
+        Me.AutoRefresh.AutoSize = True
+        Me.AutoRefresh.BackColor = System.Drawing.Color.Transparent
+        Me.AutoRefresh.Location = New System.Drawing.Point(949, 39)
+        Me.AutoRefresh.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.AutoRefresh.Name = "AutoRefresh"
+        Me.AutoRefresh.Size = New System.Drawing.Size(113, 21)
+        Me.AutoRefresh.TabIndex = 402
+        Me.AutoRefresh.Text = "Auto Refresh"
+        Me.AutoRefresh.UseVisualStyleBackColor = False
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Location = New System.Drawing.Point(701, 17)
+        Me.Label4.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(46, 17)
+        Me.Label4.TabIndex = 397
+        Me.Label4.Text = "Brand"
+        '
+        'branddesc
+        '
+        Me.branddesc.BackColor = System.Drawing.Color.AliceBlue
+        Me.branddesc.ForeColor = System.Drawing.Color.DarkGreen
+        Me.branddesc.Location = New System.Drawing.Point(677, 37)
+        Me.branddesc.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.branddesc.MaxLength = 0
+        Me.branddesc.Name = "branddesc"
+        Me.branddesc.Size = New System.Drawing.Size(121, 22)
+        Me.branddesc.TabIndex = 396
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(804, 17)
+        Me.Label3.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(56, 17)
+        Me.Label3.TabIndex = 394
+        Me.Label3.Text = "Ref No."
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(87, 16)
+        Me.Label2.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(84, 17)
+        Me.Label2.TabIndex = 393
+        Me.Label2.Text = "Document #"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(497, 16)
+        Me.Label1.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(109, 17)
+        Me.Label1.TabIndex = 392
+        Me.Label1.Text = "Item Description"
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.Location = New System.Drawing.Point(197, 16)
+        Me.Label5.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(159, 17)
+        Me.Label5.TabIndex = 391
+        Me.Label5.Text = "Customer/Vendor Name"
+        '
+        'FindItem
+        '
+        Me.FindItem.BackColor = System.Drawing.Color.AliceBlue
+        Me.FindItem.ForeColor = System.Drawing.Color.DarkGreen
+        Me.FindItem.Location = New System.Drawing.Point(425, 36)
+        Me.FindItem.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.FindItem.MaxLength = 0
+        Me.FindItem.Name = "FindItem"
+        Me.FindItem.Size = New System.Drawing.Size(243, 22)
+        Me.FindItem.TabIndex = 390
+        '
+        'findrefno
+        '
+        Me.findrefno.BackColor = System.Drawing.Color.AliceBlue
+        Me.findrefno.ForeColor = System.Drawing.Color.DarkGreen
+        Me.findrefno.Location = New System.Drawing.Point(808, 36)
+        Me.findrefno.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.findrefno.MaxLength = 0
+        Me.findrefno.Name = "findrefno"
+        Me.findrefno.Size = New System.Drawing.Size(120, 22)
+        Me.findrefno.TabIndex = 389
+        '
+        'findvoch
+        '
+        Me.findvoch.BackColor = System.Drawing.Color.AliceBlue
+        Me.findvoch.ForeColor = System.Drawing.Color.DarkGreen
+        Me.findvoch.Location = New System.Drawing.Point(64, 36)
+        Me.findvoch.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.findvoch.MaxLength = 0
+        Me.findvoch.Name = "findvoch"
+        Me.findvoch.Size = New System.Drawing.Size(128, 22)
+        Me.findvoch.TabIndex = 388
+        '
+        'FindNow
+        '
+        Me.FindNow.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.FindNow.Location = New System.Drawing.Point(949, 2)
+        Me.FindNow.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.FindNow.Name = "FindNow"
+        Me.FindNow.Size = New System.Drawing.Size(100, 31)
+        Me.FindNow.TabIndex = 387
+        Me.FindNow.Text = "Find &Now"
+        Me.FindNow.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.FindNow.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.FindNow.UseVisualStyleBackColor = False
+        '
+        'FindAcct
+        '
+        Me.FindAcct.BackColor = System.Drawing.Color.AliceBlue
+        Me.FindAcct.ForeColor = System.Drawing.Color.DarkGreen
+        Me.FindAcct.Location = New System.Drawing.Point(201, 36)
+        Me.FindAcct.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.FindAcct.MaxLength = 0
+        Me.FindAcct.Name = "FindAcct"
+        Me.FindAcct.Size = New System.Drawing.Size(215, 22)
+        Me.FindAcct.TabIndex = 386
+        '
+        'vochtype
+        '
+        Me.vochtype.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.vochtype.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.vochtype.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.vochtype.Location = New System.Drawing.Point(9, 4)
+        Me.vochtype.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.vochtype.MaxLength = 0
+        Me.vochtype.Name = "vochtype"
+        Me.vochtype.ReadOnly = True
+        Me.vochtype.Size = New System.Drawing.Size(45, 23)
+        Me.vochtype.TabIndex = 385
+        Me.vochtype.TabStop = False
+        '
+        'brancode
+        '
+        Me.brancode.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.brancode.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.brancode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.brancode.Location = New System.Drawing.Point(9, 36)
+        Me.brancode.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.brancode.MaxLength = 0
+        Me.brancode.Name = "brancode"
+        Me.brancode.ReadOnly = True
+        Me.brancode.Size = New System.Drawing.Size(45, 23)
+        Me.brancode.TabIndex = 380
+        Me.brancode.TabStop = False
+        '
+        'FindUnInvoiced
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 16.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1085, 411)
+        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.PanelAcct)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.MaximizeBox = False
+        Me.Name = "FindUnInvoiced"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Uninvoiced Documents"
+        Me.Panel2.ResumeLayout(False)
+        CType(Me.FindGrid, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.PanelAcct.ResumeLayout(False)
+        Me.PanelAcct.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents FindGrid As System.Windows.Forms.DataGridView
+    Friend WithEvents PanelAcct As System.Windows.Forms.Panel
+    Friend WithEvents brancode As System.Windows.Forms.TextBox
+    Friend WithEvents vochtype As System.Windows.Forms.TextBox
+    Friend WithEvents findrefno As System.Windows.Forms.TextBox
+    Friend WithEvents findvoch As System.Windows.Forms.TextBox
+    Friend WithEvents FindNow As System.Windows.Forms.Button
+    Friend WithEvents FindAcct As System.Windows.Forms.TextBox
+    Friend WithEvents FindItem As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents branddesc As System.Windows.Forms.TextBox
+    Friend WithEvents AutoRefresh As System.Windows.Forms.CheckBox
+End Class
