@@ -39,7 +39,7 @@ Module ADWebAPIs
     Public Function adusers_getdata(ByVal muserid As String) As DataTable
         mQuery = "Select userid,username,userpwd,emailid,usertype,bdateentry,noofbdays,defaultmodule,Appalow_cons1,entruser,entrdate,islocked,lockuser,lockdate,"
         mQuery += "inactive,inactuser,inactdate,iscancel,cancuser,cancuser,cancdate,updtuser,updtdate from adusers where 1=1 "
-        mQuery += "and isnull(userinvisible,0)<=0 "
+        mQuery += "and ifnull(userinvisible,0)<=0 "
 
         If (Trim(muserid).Length > 0) Then mQuery += "and userid='" & SqlStr(muserid) & "' "
         mQuery += "order by userid "

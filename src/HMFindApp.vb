@@ -167,7 +167,7 @@ Public Class HMFindApp
 
             End If
             Dim findappdate2 As Date = findappdate.Value
-            mFindQuery = mFindQuery & "a.appdate=" & Format(findappdate2, sDtQuery) & ""
+            mFindQuery = mFindQuery & "a.appdate='" & Format(findappdate2, sDtQuery) & "'"
         End If
         mQuery = "select  a.appid,a.consid,a.drname,a.appdate,a.napptimeampm as ampm,a.napptimehr as ampml,"
         mQuery = mQuery & "a.napptimehr,a.napptimemn,a.napptimehr24,a.apptime,a.bdate,a.mrno,a.patientname,a.cell,a.phone,a.userid as drby,"
@@ -225,7 +225,7 @@ Public Class HMFindApp
                 sfindappid = CInt(Val(FindGrid.Rows(e.RowIndex).Cells("appid").Value))
                 sfinddrname = Trim(FindGrid.Rows(e.RowIndex).Cells("drname").Value)
 
-                sfindappdate = CDate(FindGrid.Rows(e.RowIndex).Cells("appdatefmt").Value)
+                sfindappdate = CDate(FindGrid.Rows(e.RowIndex).Cells("appdate").Value)
                 Me.Close()
             End With
         End If

@@ -26,6 +26,10 @@ Partial Class ShowPDF
         Me.ToolStrip = New System.Windows.Forms.ToolStrip()
         Me.cmdPrvw = New System.Windows.Forms.ToolStripButton()
         Me.cmdPrnt = New System.Windows.Forms.ToolStripButton()
+        Me.cmdHTML = New System.Windows.Forms.ToolStripButton()
+        Me.cmdXLS = New System.Windows.Forms.ToolStripButton()
+        Me.cmdPDF = New System.Windows.Forms.ToolStripButton()
+        Me.cmdDoc = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.cmdExt = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
@@ -39,7 +43,7 @@ Partial Class ShowPDF
         '
         'ToolStrip
         '
-        Me.ToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cmdPrvw, Me.cmdPrnt, Me.ToolStripSeparator1, Me.cmdExt, Me.ToolStripSeparator2})
+        Me.ToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cmdPrvw, Me.cmdPrnt, Me.cmdHTML, Me.cmdXLS, Me.cmdPDF, Me.cmdDoc, Me.ToolStripSeparator1, Me.cmdExt, Me.ToolStripSeparator2})
         Me.ToolStrip.Location = New System.Drawing.Point(0, 0)
         Me.ToolStrip.Name = "ToolStrip"
         Me.ToolStrip.Size = New System.Drawing.Size(999, 36)
@@ -68,6 +72,46 @@ Partial Class ShowPDF
         Me.cmdPrnt.Tag = "F01-08"
         Me.cmdPrnt.Text = "&Print"
         Me.cmdPrnt.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'cmdHTML
+        '
+        Me.cmdHTML.AutoSize = False
+        Me.cmdHTML.Image = CType(resources.GetObject("cmdHTML.Image"), System.Drawing.Image)
+        Me.cmdHTML.ImageTransparentColor = System.Drawing.Color.Black
+        Me.cmdHTML.Name = "cmdHTML"
+        Me.cmdHTML.Size = New System.Drawing.Size(40, 33)
+        Me.cmdHTML.Text = "&HTML"
+        Me.cmdHTML.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'cmdXLS
+        '
+        Me.cmdXLS.AutoSize = False
+        Me.cmdXLS.Image = CType(resources.GetObject("cmdXLS.Image"), System.Drawing.Image)
+        Me.cmdXLS.ImageTransparentColor = System.Drawing.Color.Black
+        Me.cmdXLS.Name = "cmdXLS"
+        Me.cmdXLS.Size = New System.Drawing.Size(40, 33)
+        Me.cmdXLS.Text = "&XLS"
+        Me.cmdXLS.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'cmdPDF
+        '
+        Me.cmdPDF.AutoSize = False
+        Me.cmdPDF.Image = CType(resources.GetObject("cmdPDF.Image"), System.Drawing.Image)
+        Me.cmdPDF.ImageTransparentColor = System.Drawing.Color.Black
+        Me.cmdPDF.Name = "cmdPDF"
+        Me.cmdPDF.Size = New System.Drawing.Size(40, 33)
+        Me.cmdPDF.Text = "PD&F"
+        Me.cmdPDF.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'cmdDoc
+        '
+        Me.cmdDoc.AutoSize = False
+        Me.cmdDoc.Image = CType(resources.GetObject("cmdDoc.Image"), System.Drawing.Image)
+        Me.cmdDoc.ImageTransparentColor = System.Drawing.Color.Black
+        Me.cmdDoc.Name = "cmdDoc"
+        Me.cmdDoc.Size = New System.Drawing.Size(40, 33)
+        Me.cmdDoc.Text = "&DOC"
+        Me.cmdDoc.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         '
         'ToolStripSeparator1
         '
@@ -141,6 +185,10 @@ Partial Class ShowPDF
     Friend WithEvents ToolStrip As System.Windows.Forms.ToolStrip
     Friend WithEvents cmdPrvw As System.Windows.Forms.ToolStripButton
     Friend WithEvents cmdPrnt As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdHTML As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdXLS As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdPDF As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdDoc As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents cmdExt As System.Windows.Forms.ToolStripButton
     Friend WithEvents PanelAcct As System.Windows.Forms.Panel

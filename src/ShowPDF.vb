@@ -75,7 +75,7 @@ Public Class ShowPDF
 
     End Sub
 
-    Private Sub cmdHTML_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdHTML_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHTML.Click
         Dim SaveFileDialog = New System.Windows.Forms.SaveFileDialog()
         SaveFileDialog.Filter = "HTML Documents (*.html)|*.html"
         SaveFileDialog.FileName = "htmlfile1.html"
@@ -101,7 +101,7 @@ Public Class ShowPDF
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub cmdXLS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdXLS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdXLS.Click
         Dim SaveFileDialog = New System.Windows.Forms.SaveFileDialog()
         SaveFileDialog.Filter = "Excel Documents (*.xls)|*.xls"
         SaveFileDialog.FileName = "Excel1.xls"
@@ -123,7 +123,7 @@ Public Class ShowPDF
         End If
         Me.Cursor = Cursors.Default
     End Sub
-    Private Sub cmdPDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdPDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPDF.Click
         Dim SaveFileDialog = New System.Windows.Forms.SaveFileDialog()
         SaveFileDialog.Filter = "PDF Documents (*.pdf)|*.pdf"
         SaveFileDialog.FileName = "PDFDocument.PDF"
@@ -162,7 +162,7 @@ Public Class ShowPDF
         End If
         Me.Cursor = Cursors.Default
     End Sub
-    Private Sub cmdDoc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdDoc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDoc.Click
         Dim SaveFileDialog = New System.Windows.Forms.SaveFileDialog()
         SaveFileDialog.Filter = "Word Documents (*.doc)|*.doc"
         SaveFileDialog.FileName = "worddoc1.doc"
