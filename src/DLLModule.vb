@@ -19,6 +19,26 @@ Module DLLModule
     Public sfindappdate As Date
     Public mdatefm, mdateto As Date
 
+    ''' <summary>
+    ''' The look of the module's read-only grids: a navy bold header, black lines, no row headers.
+    ''' </summary>
+    Public Sub Style_Grid(ByVal grid As DataGridView)
+        With grid.ColumnHeadersDefaultCellStyle
+            .BackColor = Color.Navy
+            .ForeColor = Color.White
+            .Font = New Font(grid.Font, FontStyle.Bold)
+            .Alignment = DataGridViewContentAlignment.MiddleCenter
+        End With
+        With grid
+            .ReadOnly = True
+            .ColumnHeadersBorderStyle = DataGridViewHeaderBorderStyle.Single
+            .CellBorderStyle = DataGridViewCellBorderStyle.Single
+            .GridColor = Color.Black
+            .RowHeadersVisible = False
+            .MultiSelect = False
+        End With
+    End Sub
+
     Public Sub Para2Var(ByVal s_objtag As Object)
         sObjTag = s_objtag
         dsnCompStr = MAINCLASS.Set_constring

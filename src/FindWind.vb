@@ -24,22 +24,9 @@ Public Class FindWind
 
     Private Sub FindWind_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = sHelpCapt
-        With FindGrid.ColumnHeadersDefaultCellStyle
-            .BackColor = Color.Navy
-            .ForeColor = Color.White
-            .Font = New Font(FindGrid.Font, FontStyle.Bold)
-            .Alignment = DataGridViewContentAlignment.MiddleCenter
-        End With
-        With FindGrid
-            .ReadOnly = True
-            .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
-            .ColumnHeadersBorderStyle = DataGridViewHeaderBorderStyle.Single
-            .CellBorderStyle = DataGridViewCellBorderStyle.Single
-            .GridColor = Color.Black
-            .RowHeadersVisible = False
-            .SelectionMode = DataGridViewSelectionMode.FullRowSelect
-            .MultiSelect = False
-        End With
+        Style_Grid(FindGrid)
+        FindGrid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
+        FindGrid.SelectionMode = DataGridViewSelectionMode.FullRowSelect
         dtFindHelpData = getdata(dsnCompType, dsnCompStr, sHelpRSet)
         FindGrid.DataSource = dtFindHelpData.DefaultView
         ' "20,60," gives the columns widths in that proportion.

@@ -40,22 +40,9 @@ Public Class HMViewCProc
     End Sub
 
     Private Sub cmdView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdView.Click
-        With FindGrid.ColumnHeadersDefaultCellStyle
-            .BackColor = Color.Navy
-            .ForeColor = Color.White
-            .Font = New Font(FindGrid.Font, FontStyle.Bold)
-            .Alignment = DataGridViewContentAlignment.MiddleCenter
-        End With
-        With FindGrid
-            .ReadOnly = True
-            .AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.DisplayedCellsExceptHeaders
-            .ColumnHeadersBorderStyle = DataGridViewHeaderBorderStyle.Single
-            .CellBorderStyle = DataGridViewCellBorderStyle.Single
-            .GridColor = Color.Black
-            .RowHeadersVisible = False
-            .SelectionMode = DataGridViewSelectionMode.CellSelect
-            .MultiSelect = False
-        End With
+        Style_Grid(FindGrid)
+        FindGrid.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.DisplayedCellsExceptHeaders
+        FindGrid.SelectionMode = DataGridViewSelectionMode.CellSelect
         mdatefm = CDate(datefm.Text) : mdateto = CDate(dateto.Text)
         dtView = glintchck_getmQuery(mdatefm, mdateto, drname.Text, staffshift.Text)
         FindGrid.DataSource = dtView.DefaultView
