@@ -25,14 +25,13 @@ Public Class FindWind
     Private Sub FindWind_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = sHelpCapt
         Style_Grid(FindGrid)
-        FindGrid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
         FindGrid.SelectionMode = DataGridViewSelectionMode.FullRowSelect
         dtFindHelpData = getdata(dsnCompType, dsnCompStr, sHelpRSet)
         FindGrid.DataSource = dtFindHelpData.DefaultView
-        ' "20,60," gives the columns widths in that proportion.
+        ' "20,60," gives each column its share of the grid's width, in percent.
         Dim widths() As String = Split(sHelpColWidth & "", ",")
         For n As Integer = 0 To Math.Min(widths.Length, FindGrid.Columns.Count) - 1
-            If Val(widths(n)) > 0 Then FindGrid.Columns(n).FillWeight = Val(widths(n))
+            If Val(widths(n)) > 0 Then FindGrid.Columns(n).Width = FindGrid.ClientSize.Width * Val(widths(n)) / 100
         Next
     End Sub
 
