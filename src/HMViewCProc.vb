@@ -4,7 +4,6 @@ Public Class HMViewCProc
     ''' GLWebAPIs.glintchck_getmQuery, with the date, consultant and appointment lookups and a
     ''' report preview.
     ''' </summary>
-    Dim dtView As DataTable
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
         Dim KeyPressed As Keys = CType(msg.WParam.ToInt32(), Keys)
@@ -17,6 +16,9 @@ Public Class HMViewCProc
 
     Private Sub HMViewCProc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Len(Trim(sMenuDesc)) > 0 Then Me.Text = sMenuDesc
+        Style_Grid(FindGrid)
+        FindGrid.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.DisplayedCellsExceptHeaders
+        FindGrid.SelectionMode = DataGridViewSelectionMode.CellSelect
         datefm.Text = Format(mdatefm, sDtFormatMMM)
         dateto.Text = Format(mdateto, sDtFormatMMM)
     End Sub
@@ -40,12 +42,8 @@ Public Class HMViewCProc
     End Sub
 
     Private Sub cmdView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdView.Click
-        Style_Grid(FindGrid)
-        FindGrid.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.DisplayedCellsExceptHeaders
-        FindGrid.SelectionMode = DataGridViewSelectionMode.CellSelect
         mdatefm = CDate(datefm.Text) : mdateto = CDate(dateto.Text)
-        dtView = glintchck_getmQuery(mdatefm, mdateto, drname.Text, staffshift.Text)
-        FindGrid.DataSource = dtView.DefaultView
+        FindGrid.DataSource = glintchck_getmQuery(mdatefm, mdateto, drname.Text, staffshift.Text).DefaultView
     End Sub
 
     Private Sub cmdFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFind.Click
