@@ -114,7 +114,7 @@ Public Class FindUnInvoiced
             If Len(Trim(branddesc.Text)) > 0 Then
                 mFindQuery = mFindQuery + "and e.branddesc like '%" + Replace(Trim(branddesc.Text), "'", "''") + "%' "
             End If
-            mFindQuery = mFindQuery + "and not exists(select x.vochno from glmast x where (x.iscancel is null or x.iscancel<=0) "
+            mFindQuery = mFindQuery + "and not exists(select x.vochno from glmast" + sYearTag + " x where (x.iscancel is null or x.iscancel<=0) "
             mFindQuery = mFindQuery + "and x.vochtype in('PUR') and x.porno=a.vochno "
             mFindQuery = mFindQuery + ") "
             mFindQuery = mFindQuery + "order by a.vochno desc,b.tranno "
@@ -158,7 +158,7 @@ Public Class FindUnInvoiced
             If Len(Trim(branddesc.Text)) > 0 Then
                 mFindQuery = mFindQuery + "and e.branddesc like '%" + Replace(Trim(branddesc.Text), "'", "''") + "%' "
             End If
-            mFindQuery = mFindQuery + "and not exists(select x.vochno from glmast x where (x.iscancel is null or x.iscancel<=0) "
+            mFindQuery = mFindQuery + "and not exists(select x.vochno from glmast" + sYearTag + " x where (x.iscancel is null or x.iscancel<=0) "
             mFindQuery = mFindQuery + "and x.vochtype in('SLS','CSL') and x.squoteno=a.vochno "
             mFindQuery = mFindQuery + ") "
             mFindQuery = mFindQuery + "order by a.vochno desc,b.tranno "

@@ -49,6 +49,26 @@ Public Class FindUnInvoicedTests
     End Sub
 
     <Fact>
+    Public Sub UnderAYearTagTheInvoicesAreLookedForInThatYearsTable()
+        Exec("create table if not exists glmast2026 like glmast", "create table if not exists ictran2026 like ictran",
+             "create table if not exists glaccts2026 like glaccts", "create table if not exists icitems2026 like icitems",
+             "delete from glmast2026", "insert into glmast2026 select * from glmast", "delete from glmast")
+        OpenModule("A")
+        sYearTag = "2026"
+        Try
+            Open("POR")
+            finder.FindNow.PerformClick()
+            Assert.Equal({"P003", "P001"}, Column(finder.FindGrid, "VoucherNo"))
+            finder.Close()
+            Open("SQT")
+            finder.FindNow.PerformClick()
+            Assert.Equal({"Q004", "Q001"}, Column(finder.FindGrid, "VoucherNo"))
+        Finally
+            sYearTag = ""
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub WithAutoRefreshTheTextFiltersNarrowTheRowsAsTheUserTypes()
         OpenModule("A", 0, 1)
         Open("POR")
