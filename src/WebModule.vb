@@ -26,9 +26,9 @@ Module WebModule
 
         Try
             ' File.Create replaces any existing file at downloadpath.
-            Dim file As System.IO.FileStream = System.IO.File.Create(downloadpath)
-            file.Write(fileData, 0, fileData.Length)
-            file.Close()
+            Using file As System.IO.FileStream = System.IO.File.Create(downloadpath)
+                file.Write(fileData, 0, fileData.Length)
+            End Using
         Catch ex As System.Exception
             Return ex.Message
         End Try
@@ -94,6 +94,7 @@ Module WebModule
             fs.Dispose()
         Catch ex As Exception
             ReturText = ex.Message
+            fs.Close()
         End Try
 
         Return ReturText
