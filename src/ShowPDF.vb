@@ -83,9 +83,8 @@ Public Class ShowPDF
         If (SaveFileDialog.ShowDialog() = DialogResult.OK) Then
             Try
                 Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
-                ' Passing True appends, so saving to an existing file adds the report after its
-                ' old contents instead of replacing them.
-                My.Computer.FileSystem.WriteAllText(SaveFileDialog.FileName, WebBrowser1.DocumentText, True)
+                ' Passing False replaces the old contents of an existing file with the report.
+                My.Computer.FileSystem.WriteAllText(SaveFileDialog.FileName, WebBrowser1.DocumentText, False)
                 Me.Cursor = Cursors.Default
                 If File.Exists(SaveFileDialog.FileName) Then
                     MsgBox(SaveFileDialog.FileName & " created successfully!")
@@ -110,7 +109,7 @@ Public Class ShowPDF
             Try
                 Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
                 ' This writes the page's HTML markup unchanged under an .xls name.
-                My.Computer.FileSystem.WriteAllText(SaveFileDialog.FileName, WebBrowser1.DocumentText, True)
+                My.Computer.FileSystem.WriteAllText(SaveFileDialog.FileName, WebBrowser1.DocumentText, False)
                 Me.Cursor = Cursors.Default
                 If File.Exists(SaveFileDialog.FileName) Then
                     MsgBox(SaveFileDialog.FileName & " created successfully!")
@@ -135,19 +134,20 @@ Public Class ShowPDF
                 Dim filepath As String = SaveFileDialog.FileName
                 Dim stringWriter As New System.IO.StringWriter()
                 ' FileMode.Create replaces any existing file of the same name.
-                Dim ostream As New FileStream(filepath, FileMode.Create)
-                ' A4 page with margins of 10 left, 10 right, 100 top and 0 bottom.
-                Dim doc As New iTextSharp.text.Document(iTextSharp.text.PageSize.A4, 10, 10, 100, 0)
-                Dim worker As New iTextSharp.text.html.simpleparser.HTMLWorker(doc)
+                Using ostream As New FileStream(filepath, FileMode.Create)
+                    ' A4 page with margins of 10 left, 10 right, 100 top and 0 bottom.
+                    Dim doc As New iTextSharp.text.Document(iTextSharp.text.PageSize.A4, 10, 10, 100, 0)
+                    Dim worker As New iTextSharp.text.html.simpleparser.HTMLWorker(doc)
 
-                ' The writer must be attached before Open so the document's output goes to the
-                ' file stream.
-                iTextSharp.text.pdf.PdfWriter.GetInstance(doc, ostream)
-                doc.Open()
-                worker.Parse(stringReader)
-                ' Close finishes the PDF; content parsed before this point is what ends up in the
-                ' file.
-                doc.Close()
+                    ' The writer must be attached before Open so the document's output goes to the
+                    ' file stream.
+                    iTextSharp.text.pdf.PdfWriter.GetInstance(doc, ostream)
+                    doc.Open()
+                    worker.Parse(stringReader)
+                    ' Close finishes the PDF; content parsed before this point is what ends up in the
+                    ' file.
+                    doc.Close()
+                End Using
 
                 Me.Cursor = Cursors.Default
                 If File.Exists(SaveFileDialog.FileName) Then
@@ -170,9 +170,8 @@ Public Class ShowPDF
         If (SaveFileDialog.ShowDialog() = DialogResult.OK) Then
             Try
                 Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
-                ' As with Excel, the Word file holds HTML markup and is appended to if it already
-                ' exists.
-                My.Computer.FileSystem.WriteAllText(SaveFileDialog.FileName, WebBrowser1.DocumentText, True)
+                ' As with Excel, the Word file holds HTML markup and replaces an existing file.
+                My.Computer.FileSystem.WriteAllText(SaveFileDialog.FileName, WebBrowser1.DocumentText, False)
                 Me.Cursor = Cursors.Default
                 If File.Exists(SaveFileDialog.FileName) Then
                     MsgBox(SaveFileDialog.FileName & " created successfully!")
