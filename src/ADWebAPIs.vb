@@ -2,7 +2,7 @@ Imports MySql.Data.MySqlClient
 
 Module ADWebAPIs
 #Region "Global Definitions"
-    Dim mQuery As String = "" : Dim m_errmessage As String = ""
+    <ThreadStatic> Dim mQuery As String = "" : <ThreadStatic> Dim m_errmessage As String = ""
 
     Private Function SqlStr(ByVal mvalue As String) As String
         SqlStr = Replace(mvalue, "'", "''")

@@ -24,6 +24,7 @@ Module GLModule
         End If
     End Function
     Public Function GetGLBalance(ByVal MBranList As String, ByVal m_glcode As String) As Double
+        Dim mQuery As String
         Dim Balance As Double = 0.0
         Dim mIntRead As DataTable
         mQuery = "select sum(dt.closamnt) as closamnt "

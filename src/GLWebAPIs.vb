@@ -1,9 +1,9 @@
 Option Strict Off
 Option Explicit On
 Module GLWebAPIs
-    Dim mQuery As String = ""
+    <ThreadStatic> Dim mQuery As String = ""
 
-    Dim m_errmessage As String = ""
+    <ThreadStatic> Dim m_errmessage As String = ""
 
     Private Function SqlStr(ByVal value As String) As String
         Return Replace(value, "'", "''")
@@ -68,7 +68,7 @@ Module GLWebAPIs
             mQuery = mQuery & "Values('" & SqlStr(vochtype) & "',"
             mQuery = mQuery & "'" & SqlStr(Trim(vochno)) & "','" & mprefix & "',"
             mQuery = mQuery & iscancel & ","
-            mQuery = mQuery & "0,'',null,'" & sUserId & "','" & Format(Now, "yyyy/MM/dd hh:mm") & "'"
+            mQuery = mQuery & "0,'',null,'" & sUserId & "','" & Format(Now, "yyyy/MM/dd HH:mm") & "'"
             mQuery = mQuery & ")"
             m_errmessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
         End If
@@ -208,7 +208,7 @@ Module GLWebAPIs
         mQuery = "Update glmast set "
         mQuery = mQuery & "iscancel=1,"
         mQuery = mQuery & "cancuser='" & sUserId & "',"
-        mQuery = mQuery & "cancdate='" & Format(Now, "yyyy/MM/dd hh:mm") & "' "
+        mQuery = mQuery & "cancdate='" & Format(Now, "yyyy/MM/dd HH:mm") & "' "
         mQuery = mQuery & "where vochtype='" & SqlStr(vochtype) & "' and vochno='" & SqlStr(vochno) & "' "
         m_errmessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
         Return m_errmessage
@@ -554,7 +554,7 @@ Module GLWebAPIs
             ByVal acctcdfm As String, ByVal sVochTypeList As String) As DataTable
         Dim dt As DataTable
 
-        mQuery = "select convert(varchar(10),a.vochdate,103) as VochDate,a.VochType as VochType,a.Vochno as VochNo,"
+        mQuery = "select a.vochdate as VochDate,a.VochType as VochType,a.Vochno as VochNo,"
         mQuery = mQuery & "a.acctcode as AcctCode,b.acctdesc as AcctDesc,a.RefNo,a.Remarks,"
         mQuery = mQuery & "a.dramount as Debit,a.cramount as Credit,0 as CBalance "
         mQuery = mQuery & "from (gltran a "
@@ -584,7 +584,7 @@ Module GLWebAPIs
         End If
 
         mQuery = mQuery & "union all "
-        mQuery = mQuery & "select convert(varchar(10),a.vochdate,103) as VochDate,a.VochType as VochType,a.Vochno as VochNo,"
+        mQuery = mQuery & "select a.vochdate as VochDate,a.VochType as VochType,a.Vochno as VochNo,"
         mQuery = mQuery & "a.cracctcode as AcctCode,b.acctdesc as AcctDesc,a.RefNo,a.crRemarks,"
         mQuery = mQuery & "0 as Debit,abs(a.cramount) as Credit,0 as CBalance "
         mQuery = mQuery & "from (gltranlink a "
