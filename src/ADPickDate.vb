@@ -47,7 +47,7 @@ Public Class ADPickDate
         sPickDate = dateselected.Text
     End Sub
 
-    Private Sub ADChPwd_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub ADPickDate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         dateselected.Text = sPickDate
         dateinit.Text = sPickDate
         Try

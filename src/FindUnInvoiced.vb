@@ -44,14 +44,14 @@ Public Class FindUnInvoiced
 
     End Function
 
-    Private Sub GLTranlist_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FindUnInvoiced_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         AutoRefresh.Checked = sFindAutoRefr
         If AutoRefresh.Checked = True Then
             Find_Now()
         End If
     End Sub
 
-    Private Sub GLTranlist_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+    Private Sub FindUnInvoiced_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
         Me.Cursor = Cursors.Default
     End Sub
 

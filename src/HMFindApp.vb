@@ -69,7 +69,7 @@ Public Class HMFindApp
 
     End Function
 
-    Private Sub POUpdtPUR_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub HMFindApp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         AlowAdd = True : AlowEdt = True : AlowDel = True : AlowPrnt = True
         ActiInit = VariantType.Empty : CurRec = VariantType.Empty : AddMode = VariantType.Empty
         mCurrDate = Now()
@@ -92,7 +92,7 @@ Public Class HMFindApp
         Return "'" & Replace(Replace(value, "\", "\\"), "'", "''") & "'"
     End Function
 
-#Region "SearhNow"
+#Region "SearchNow"
     Private Sub FindNow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindNow.Click
         Find_Now()
     End Sub

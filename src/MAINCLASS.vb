@@ -29,13 +29,13 @@ Public Class MAINCLASS
         End Set
     End Property
 
-    Private Shared v_branid As String
+    Private Shared v_brancode As String
     Public Shared Property Set_BranCode() As String
         Get
-            Return v_branid
+            Return v_brancode
         End Get
         Set(ByVal value As String)
-            v_branid = value
+            v_brancode = value
         End Set
     End Property
 

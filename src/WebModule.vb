@@ -72,7 +72,7 @@ Module WebModule
         Dim buff((clen) - 1) As Byte
         ' create the file stream to upload from
         Dim fs As System.IO.FileStream = _FileInfo.OpenRead
-        Dim ReturText As String = ""
+        Dim ReturnText As String = ""
         Try
             ' get the request stream from the ftp web request (to write into)
             Dim strm As System.IO.Stream = _FtpWebRequest.GetRequestStream
@@ -93,11 +93,11 @@ Module WebModule
             fs.Close()
             fs.Dispose()
         Catch ex As Exception
-            ReturText = ex.Message
+            ReturnText = ex.Message
             fs.Close()
         End Try
 
-        Return ReturText
+        Return ReturnText
     End Function
 
     ''' <summary>
