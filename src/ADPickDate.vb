@@ -10,7 +10,7 @@ Public Class ADPickDate
 
             Case Keys.Enter
 
-                Dim actctlname As String = Me.ActiveControl.GetType().Name.Trim().ToString().ToUpper()
+                Dim actctlname As String = Me.ActiveControl.GetType().Name.Trim().ToUpper()
                 Select Case actctlname
 
                     Case "TextBox".ToUpper()

@@ -21,7 +21,7 @@ Public Class FindUnInvoiced
         Dim keyPressed As System.Windows.Forms.Keys = CType(msg.WParam.ToInt32, System.Windows.Forms.Keys)
         Select Case keyPressed
             Case Keys.Return
-                Dim strActiveCtrl As String = Me.ActiveControl.GetType().Name.Trim.ToString.ToUpper
+                Dim strActiveCtrl As String = Me.ActiveControl.GetType().Name.Trim.ToUpper
                 Select Case strActiveCtrl
                     Case "TextBox".ToUpper
 

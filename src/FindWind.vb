@@ -10,7 +10,7 @@ Public Class FindWind
         Dim key As Keys = CType(msg.WParam.ToInt32(), Keys)
         Select Case key
             Case Keys.Enter
-                Select Case Me.ActiveControl.GetType().Name.Trim.ToString.ToUpper
+                Select Case Me.ActiveControl.GetType().Name.Trim.ToUpper
                     Case "TextBox".ToUpper
                         SendKeys.Send("{tab}")
                         Return True

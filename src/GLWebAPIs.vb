@@ -105,7 +105,7 @@ Module GLWebAPIs
                         End If
                     End If
                     mQuery = "update gltran set "
-                    mQuery = mQuery & "vochdate='" & Format(vochdt, "yyyy/MM/dd").ToString & "',"
+                    mQuery = mQuery & "vochdate='" & Format(vochdt, "yyyy/MM/dd") & "',"
 
                     mQuery = mQuery & "acctcode='" & SqlStr(trandt.Rows(n).Item("acctcode")) & "',"
 

@@ -33,7 +33,7 @@ Public Class HMFindApp
             Case Keys.Enter
                 ' Matching is on the exact type name, so a derived control with another class name
                 ' gets normal Enter handling.
-                Select Case Me.ActiveControl.GetType().Name.Trim.ToString.ToUpper
+                Select Case Me.ActiveControl.GetType().Name.Trim.ToUpper
                     Case "NumericUpDown".ToUpper
                         SendKeys.Send("{tab}")
                         Return True

@@ -7,7 +7,7 @@ Public Class HMViewCProc
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
         Dim KeyPressed As Keys = CType(msg.WParam.ToInt32(), Keys)
-        If KeyPressed = Keys.Enter AndAlso Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper = "TextBox".ToUpper Then
+        If KeyPressed = Keys.Enter AndAlso Me.ActiveControl.GetType.Name.Trim.ToUpper = "TextBox".ToUpper Then
             SendKeys.Send("{tab}")
             Return True
         End If

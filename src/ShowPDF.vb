@@ -20,7 +20,7 @@ Public Class ShowPDF
             Case Keys.Enter
                 ' The control is matched by its exact type name, so a control of a derived type
                 ' with a different name keeps the normal Enter behaviour.
-                Dim ctlText As String = Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper
+                Dim ctlText As String = Me.ActiveControl.GetType.Name.Trim.ToUpper
                 If ctlText = "TextBox".ToUpper Then
                     SendKeys.Send("{tab}")
                     ' Returning True consumes the Enter so the active control never receives it.
@@ -130,7 +130,7 @@ Public Class ShowPDF
             Try
                 Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
                 Dim b As New System.Text.StringBuilder
-                Dim stringReader As New System.IO.StringReader(WebBrowser1.DocumentText.ToString)
+                Dim stringReader As New System.IO.StringReader(WebBrowser1.DocumentText)
                 Dim filepath As String = SaveFileDialog.FileName
                 Dim stringWriter As New System.IO.StringWriter()
                 ' FileMode.Create replaces any existing file of the same name.
