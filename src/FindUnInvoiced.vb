@@ -94,8 +94,7 @@ Public Class FindUnInvoiced
             End If
             If (sUserType <> "A") And (sUserType <> "S") Then
                 If sReportLimitDays <> 0 Then
-                    Dim d As DateTime = Now
-                    Dim dLimit As DateTime = d.AddDays(-sReportLimitDays)
+                    Dim dLimit As DateTime = Now.AddDays(-sReportLimitDays)
                     mFindQuery = mFindQuery + "and a.vochdate>='" + Format(dLimit, sDtQuery) + "' "
                 End If
             End If
@@ -138,8 +137,7 @@ Public Class FindUnInvoiced
             End If
             If (sUserType <> "A") And (sUserType <> "S") Then
                 If sReportLimitDays <> 0 Then
-                    Dim d As DateTime = Now
-                    Dim dLimit As DateTime = d.AddDays(-sReportLimitDays)
+                    Dim dLimit As DateTime = Now.AddDays(-sReportLimitDays)
                     mFindQuery = mFindQuery + "and a.vochdate>='" + Format(dLimit, sDtQuery) + "' "
                 End If
             End If
@@ -164,7 +162,6 @@ Public Class FindUnInvoiced
             mFindQuery = mFindQuery + "order by a.vochno desc,b.tranno "
         End If
 
-        dtFindHelpData = New System.Data.DataTable("FindHelpData")
         dtFindHelpData = getdata(dsnCompType, dsnCompStr, mFindQuery)
         FindGrid.DataSource = dtFindHelpData.DefaultView
     End Sub
@@ -176,7 +173,6 @@ Public Class FindUnInvoiced
     Private Sub FindGrid_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles FindGrid.CellDoubleClick
         If FindGrid.Rows.Count > 0 Then
             If e.RowIndex >= 0 Then
-                Dim mAcct As String = ""
                 With FindGrid
                     sFindVochType = vochtype.Text
                     sFindVochNo = .Rows(e.RowIndex).Cells(0).Value

@@ -51,13 +51,10 @@ Module GLWebAPIs
         Dim n As Integer
         Dim bexists As Boolean
         m_errmessage = ""
-        Dim tmprefxno As String
         Dim mprefix As String = ""
         Dim iscancel As Double = 0
-        tmprefxno = ""
         If Val(vochno) <= 0 Then
-            tmprefxno = ChckGLVno(vochdt, vochtype, sBranCode)
-            vochno = Trim(tmprefxno)
+            vochno = Trim(ChckGLVno(vochdt, vochtype, sBranCode))
         End If
         mQuery = "vochtype='" & SqlStr(Trim(vochtype)) & "' "
         mQuery = mQuery & "and vochno='" & SqlStr(Trim(vochno)) & "' "
@@ -86,7 +83,6 @@ Module GLWebAPIs
 
 
         If Len(Trim(m_errmessage)) <= 0 Then
-            trancount = 0
             trancount = 0
             For n = 0 To trandt.Rows.Count - 1
                 If Len(Trim(trandt.Rows(n).Item("acctcode"))) <> 0 _
@@ -289,8 +285,7 @@ Module GLWebAPIs
         End If
 
         If Len(Trim(m_errmessage)) <= 0 Then
-            mQuery = ""
-            mQuery = mQuery & "update glaccts set "
+            mQuery = "update glaccts set "
             mQuery = mQuery & mdata
             mQuery = mQuery & " where brancode=" & sBranCode & " and acctcode='" & SqlStr(acctcode) & "' "
             m_errmessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)

@@ -105,7 +105,6 @@ Public Class HMFindApp
         newstyle.ForeColor = Color.White
         newstyle.Font = New Font(FindGrid.Font, FontStyle.Bold)
         newstyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-        newstyle = Nothing
         'grid
         With FindGrid
             .ReadOnly = True
@@ -166,8 +165,7 @@ Public Class HMFindApp
                 mFindQuery = mFindQuery & " and "
 
             End If
-            Dim findappdate2 As Date = findappdate.Value
-            mFindQuery = mFindQuery & "a.appdate='" & Format(findappdate2, sDtQuery) & "'"
+            mFindQuery = mFindQuery & "a.appdate='" & Format(findappdate.Value, sDtQuery) & "'"
         End If
         mQuery = "select  a.appid,a.consid,a.drname,a.appdate,a.napptimeampm as ampm,a.napptimehr as ampml,"
         mQuery = mQuery & "a.napptimehr,a.napptimemn,a.napptimehr24,a.apptime,a.bdate,a.mrno,a.patientname,a.cell,a.phone,a.userid as drby,"

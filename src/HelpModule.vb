@@ -135,7 +135,7 @@ Module HelpModule
         ' This method only sets sHelpSele to False, so a True here must have come from the dialog.
         ' The picked text is returned in that case. Otherwise the caller's current value comes
         ' back, which keeps a field's content when the user cancels.
-        HelpShow = sHelpSele : If sHelpSele = True Then HelpShow = sHelpText Else HelpShow = currValu
+        If sHelpSele = True Then HelpShow = sHelpText Else HelpShow = currValu
     End Function
 
 End Module

@@ -70,28 +70,22 @@ Public Class MAINCLASS
     End Property
 
     Function AddMyValues(ByVal Value1 As Double, ByVal Value2 As Double) As Object
-        Dim Result As Double
-        Result = Value1 + Value2
-        AddMyValues = Result
+        Return Value1 + Value2
     End Function
 
     Function CallObject(ByVal s_objtag As Object) As Object
-        Dim result As String = "" : sErrMsg = "" : sisCallObj = True
+        sErrMsg = "" : sisCallObj = True
         Para2Var(s_objtag) : InitSetup()
 
         Dim frmobj As New HMViewCProc()
-        With frmobj
-            .Show()
-        End With
-        result = sErrMsg
-        Return result
+        frmobj.Show()
+        Return sErrMsg
     End Function
 
     Function CallForm(ByVal s_objtag As Object) As System.Windows.Forms.Form
-        Dim result As String = "" : sErrMsg = "" : sisCallObj = True
+        sErrMsg = "" : sisCallObj = True
         Para2Var(s_objtag) : InitSetup()
 
-        Dim frmobj As New HMViewCProc()
-        Return frmobj
+        Return New HMViewCProc()
     End Function
 End Class
