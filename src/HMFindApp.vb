@@ -183,12 +183,10 @@ Public Class HMFindApp
         FindGrid.DataSource = dtFindHelpData.DefaultView
 
         With FindGrid
-            ' Hidden by index, so indexes 3 to 6 (appdate, ampm, ampml, napptimehr) depend on the
-            ' select order.
-            .Columns(3).Visible = False
-            .Columns(4).Visible = False
-            .Columns(5).Visible = False
-            .Columns(6).Visible = False
+            .Columns("appdate").Visible = False
+            .Columns("ampm").Visible = False
+            .Columns("ampml").Visible = False
+            .Columns("napptimehr").Visible = False
             .Columns("napptimehr24").Visible = False
         End With
 
